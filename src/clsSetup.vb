@@ -48,15 +48,15 @@ Public Class clsSetup
             ' Each string is preceded by a Short length; the buffer is sized to it first so the
             ' read takes exactly that many characters.
             FileGet(shtChannel, shtLongueur)
-            SetupData.strImage = Space(CInt(shtLongueur))
+            SetupData.strImage = Space(shtLongueur)
             FileGet(shtChannel, SetupData.strImage, , False)
 
             FileGet(shtChannel, shtLongueur)
-            SetupData.strData = Space(CInt(shtLongueur))
+            SetupData.strData = Space(shtLongueur)
             FileGet(shtChannel, SetupData.strData, , False)
 
             FileGet(shtChannel, shtLongueur)
-            SetupData.strRepository = Space(CInt(shtLongueur))
+            SetupData.strRepository = Space(shtLongueur)
             FileGet(shtChannel, SetupData.strRepository, , False)
             FileClose(shtChannel)
             Return (SetupData.strRepository)
