@@ -27,18 +27,16 @@ Public Class Form1
         Dim bytANSI As Byte
         Dim shtZ As Short
         Dim shtWorking As Short
-        Dim intDecalage As Integer
 
         Dim strCode As String
 
-        intDecalage = 1
         strCode = ""
 
         If strCo <> "" Then
 
             ' Each character code is rotated right by one bit: 0x83 becomes 0xC1, 0x82 becomes
             ' 0x41.
-            For shtWorking = intDecalage To Len(strCo)
+            For shtWorking = 1 To Len(strCo)
                 bytANSI = CByte(Asc(Mid(strCo, shtWorking, 1)))
                 If (bytANSI And &H1) > 0 Then
                     ' Removing the low bit first keeps the halving exact, so CShort never rounds.
