@@ -22,33 +22,33 @@ Public Class Form1
         End If
     End Sub
 
-    Friend Function DeCode(ByVal strCo As String) As String
+    Friend Function DeCode(ByVal strCoded As String) As String
 
         Dim bytANSI As Byte
-        Dim shtZ As Short
+        Dim shtDecoded As Short
         Dim shtWorking As Short
 
-        Dim strCode As String
+        Dim strDecoded As String
 
-        strCode = ""
+        strDecoded = ""
 
-        If strCo <> "" Then
+        If strCoded <> "" Then
 
             ' Each character code is rotated right by one bit: 0x83 becomes 0xC1, 0x82 becomes
             ' 0x41.
-            For shtWorking = 1 To Len(strCo)
-                bytANSI = CByte(Asc(Mid(strCo, shtWorking, 1)))
+            For shtWorking = 1 To Len(strCoded)
+                bytANSI = CByte(Asc(Mid(strCoded, shtWorking, 1)))
                 If (bytANSI And &H1) > 0 Then
                     ' Removing the low bit first keeps the halving exact, so CShort never rounds.
-                    shtZ = CShort(bytANSI - &H1 + &H100)
-                    shtZ = CShort(shtZ / 2)
+                    shtDecoded = CShort(bytANSI - &H1 + &H100)
+                    shtDecoded = CShort(shtDecoded / 2)
                 Else
-                    shtZ = CShort(bytANSI / 2)
+                    shtDecoded = CShort(bytANSI / 2)
                 End If
-                strCode = strCode & Chr(shtZ)
+                strDecoded = strDecoded & Chr(shtDecoded)
             Next
         End If
-        DeCode = strCode
+        DeCode = strDecoded
 
     End Function
 
